@@ -1,14 +1,13 @@
 Option Strict On
 Option Explicit On
 
-Namespace ASP
 '''<summary>
 '''admin_passwordresetportal_auditing_graphs_aspx class.
 '''</summary>
 '''<remarks>
 '''Auto-generated partial class. Modification not recommended as any changes made to this file will be lost.
 '''</remarks>
-Partial Public Class admin_passwordresetportal_auditing_graphs_aspx
+Partial Public Class admin_passwordresetportal_auditing_graphs
 
     '''<summary>
     '''litHead control.
@@ -127,4 +126,3 @@ Partial Public Class admin_passwordresetportal_auditing_graphs_aspx
     '''</remarks>
     Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 End Class
-End Namespace

@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="graphs.aspx.vb" Inherits="admin_passwordresetportal_auditing_graphs" ViewStateEncryptionMode="Always" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="graphs.aspx.vb" Inherits="admin_passwordresetportal_auditing_graphs" ViewStateEncryptionMode="Always" %>
 
 
 <!DOCTYPE html>
