@@ -1,6 +1,11 @@
 Partial Public Class admin_passwordresetportal_auditing_graphs
     Inherits System.Web.UI.Page
 
+    ' createChart draws in the Kendo theme named by graphStyle: Metro, the skin of the page's lists.
+    Private Sub Page_Load(sender As Object, e As EventArgs) Handles Me.Load
+        graphStyle.Text = "metro"
+    End Sub
+
     ' Counts the audit events of each month of the chosen duration, ending with this month, and hands
     ' them to the chart as stocksDataSource.
     Private Sub RefreshButton_Click(sender As Object, e As EventArgs) Handles RefreshButton.Click
