@@ -81,6 +81,8 @@ Public Class PageTests
             Next
         End Using
         Assert.Equal("0,0,0,0,0,0,0,0,0,1,0,2", Refresh(3, "User Account Lockout", "12"))
+        Assert.Equal(Today.ToString("MMM yyyy", Globalization.CultureInfo.InvariantCulture),
+                     Run("var point = $('#chart').data('kendoChart').options.series[0].data.slice(-1)[0]; return point.MonthValue + ' ' + point.YearValue"))
         Assert.Equal("1,0,0,1,0,4", Refresh(0, "All Activities", "6"))
         Assert.Equal("0,0,0,0,0,0", Refresh(2, "Verification Error", "6"))
     End Sub
