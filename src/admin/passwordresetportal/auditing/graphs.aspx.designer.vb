@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 '''<summary>
-'''admin_passwordresetportal_auditing_graphs_aspx class.
+'''admin_passwordresetportal_auditing_graphs class.
 '''</summary>
 '''<remarks>
 '''Auto-generated partial class. Modification not recommended as any changes made to this file will be lost.
