@@ -35,7 +35,7 @@ Telerik.Web.UI.RadComboBoxItem = function (comboBox, option) {
 };
 
 Telerik.Web.UI.RadComboBoxItem.prototype = {
-    get_Value: function () { return this._option.value; },
+    get_value: function () { return this._option.value; },
     get_attributes: function () { return this._option; },
 
     set_visible: function (visible) {

@@ -36,7 +36,7 @@
 
             function SetActivityTypeEmptyMessage() {
                 var combo = $find("<%= ActivityTypeComboBox.ClientID %>");
-                currentPlatformID = combo.get_allItems()[0].get_Value();
+                currentPlatformID = combo.get_allItems()[0].get_value();
 
                 switch (currentPlatformID) {
                     case "0":
