@@ -197,7 +197,7 @@
             series: [{
                 type: "area",
                 field: "Value",
-                seriesName: "#=group.value#"
+                name: "#=group.value#"
             }],
             legend: {
                 position: "bottom"
