@@ -193,7 +193,7 @@
 
         $("#chart").kendoChart({
             theme: $(document).data("kendoSkin") || graphStyle,
-            dataSource: stocksDataSource,
+            dataSource: auditDataSource,
             series: [{
                 type: "area",
                 field: "Value",

@@ -7,7 +7,7 @@ Partial Public Class admin_passwordresetportal_auditing_graphs
     End Sub
 
     ' Counts the audit events of each month of the chosen duration, ending with this month, and hands
-    ' them to the chart as stocksDataSource.
+    ' them to the chart as auditDataSource.
     Private Sub RefreshButton_Click(sender As Object, e As EventArgs) Handles RefreshButton.Click
         Dim months = CInt(Duration.SelectedValue)
         Dim firstMonth = New Date(Today.Year, Today.Month, 1).AddMonths(1 - months)
@@ -45,8 +45,8 @@ Partial Public Class admin_passwordresetportal_auditing_graphs
                 .Value = count,
                 .QueryType = ActivityTypeComboBox.SelectedValue})
         Next
-        ScriptManager.RegisterStartupScript(MainPanel, Me.GetType(), "stocksDataSource",
-            "window.stocksDataSource = new kendo.data.DataSource({ data: " & New JavaScriptSerializer().Serialize(rows) &
+        ScriptManager.RegisterStartupScript(MainPanel, Me.GetType(), "auditDataSource",
+            "window.auditDataSource = new kendo.data.DataSource({ data: " & New JavaScriptSerializer().Serialize(rows) &
             ", group: { field: ""QueryType"" } });", True)
     End Sub
 End Class
