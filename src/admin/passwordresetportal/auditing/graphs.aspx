@@ -25,7 +25,7 @@
                 InitializeRequest();
                 InitializeResponse();
 
-                Platform = $find("<%=ActivityTypeComboBox.ClientID %>");
+                activityTypeComboBox = $find("<%=ActivityTypeComboBox.ClientID %>");
                 duration = $find("<%=Duration.ClientID %>");
             }
 
